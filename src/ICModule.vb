@@ -1,4 +1,4 @@
-Module ICModule
+Public Module ICModule
     Public Function GetProjects() As DataTable
         ' Sorted by description rather than code, so list order follows display text.
         Return getdata(dsnCompType, dsnCompStr, "select * from glprojects order by projdesc")
